@@ -92,6 +92,10 @@ Public Class DsCustomerOrders
         Me.BoOrderItems1.SynchronizingObject = Nothing
         Me.BoProducts1.ParentContainer = Me
         Me.BoProducts1.SynchronizingObject = Nothing
+        Me.AddBusinessObject(Me.BoCustomer1)
+        Me.AddBusinessObject(Me.BoOrders1)
+        Me.AddBusinessObject(Me.BoOrderItems1)
+        Me.AddBusinessObject(Me.BoProducts1)
         CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
 
     End Sub
