@@ -131,7 +131,6 @@ Public Class DataSetBase
    End Sub
 
    Public Sub RemoveBusinessObject(ByVal BusinessObject As MicroFour.StrataFrame.Business.BusinessLayerBase)
-      _BusinessObjects.Remove(CType(BusinessObject, BusinessLayer))
       ' The child relation must be removed before the table, because Tables.Remove throws for a
       ' table still in a relation. A table that is the parent in another relation still cannot be
       ' removed.
@@ -139,6 +138,7 @@ Public Class DataSetBase
          Me.Relations.Remove(CType(BusinessObject, BusinessLayer).TableName & "Relation")
       End If
       Me.Tables.Remove(CType(BusinessObject, BusinessLayer).CurrentDataTable.TableName)
+      _BusinessObjects.Remove(CType(BusinessObject, BusinessLayer))
 
    End Sub
 

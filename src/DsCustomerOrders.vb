@@ -50,9 +50,12 @@ Public Class DsCustomerOrders
             BoOrderItems1.FillByParent()
             Me.CopyDataFrom(BoOrderItems1)
 
+            ' A product that an earlier item already brought in is not loaded again.
             For Each boItems As BoOrderItems In BoOrderItems1.GetEnumerable
-                BoProducts1.FillByPrimaryKey(boItems.orit_prod_pk)
-                Me.CopyDataFrom(BoProducts1)
+                If Tables(BoProducts1.TableName).Select("prod_pk = " & boItems.orit_prod_pk.ToString).Length = 0 Then
+                    BoProducts1.FillByPrimaryKey(boItems.orit_prod_pk)
+                    Me.CopyDataFrom(BoProducts1)
+                End If
             Next
         Next
     End Sub

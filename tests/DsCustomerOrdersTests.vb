@@ -23,6 +23,7 @@ Public Class DsCustomerOrdersTests
          Assert.NotEmpty(Item.GetChildRows("ProductRelation"))
       Next
       Assert.Equal({7, 8}, Keys(Orders.Tables("Products").Rows.Cast(Of DataRow), "prod_pk"))
+      Assert.Equal(2, Orders.Tables("Products").Rows.Count)
 
       Orders.Fill(2)
 
