@@ -53,7 +53,6 @@ Public Class DataSetBase
    Public Overridable Sub SetRelations()
       'Re-initialize the Relations
       Relations.Clear()
-      Dim ParentFieldName As String
       Dim tInst As MicroFour.StrataFrame.Business.BusinessLayer
       Dim tType As Type
       Dim bo As MicroFour.StrataFrame.Business.BusinessLayer
@@ -71,9 +70,6 @@ Public Class DataSetBase
             ' throws. The instance is used only for its TableName, and that parent table must
             ' already be in Tables.
             tInst = CType(Activator.CreateInstance(tType), MicroFour.StrataFrame.Business.BusinessLayer)
-
-            ' Get the Parent FieldList
-            ParentFieldName = bo.ParentRelationship.ParentPrimaryKeyField(0)
 
             ' Make the relationship
             Me.Relations.Add(bo.CurrentDataTable.TableName & "Relation", _
@@ -111,8 +107,6 @@ Public Class DataSetBase
    End Sub
 
    Public Sub AddBusinessObject(ByVal BusinessObject As MicroFour.StrataFrame.Business.BusinessLayerBase)
-      Dim bo As MicroFour.StrataFrame.Business.BusinessLayerBase
-      bo = BusinessObject
       ' The table is added before the object, so a failing Tables.Add leaves _BusinessObjects
       ' unchanged. Relations are not rebuilt here; call SetRelations again afterwards.
       Me.Tables.Add(CType(BusinessObject, BusinessLayer).CurrentDataTable)
