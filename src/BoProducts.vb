@@ -516,15 +516,15 @@ Public Class BoProducts
       _FieldNativeDbTypes = New System.Collections.Generic.Dictionary(Of String, Int32)(9)
       ' prod_pk and prod_Version share a value, as do prod_Name and prod_Desc, matching their
       ' shared DbType entries above.
-      _FieldNativeDbTypes.Add("prod_pk", 8)
-      _FieldNativeDbTypes.Add("prod_SKU", 22)
-      _FieldNativeDbTypes.Add("prod_Name", 12)
-      _FieldNativeDbTypes.Add("prod_Desc", 12)
-      _FieldNativeDbTypes.Add("prod_Price", 9)
-      _FieldNativeDbTypes.Add("prod_Image", 21)
-      _FieldNativeDbTypes.Add("prod_IsActive", 2)
-      _FieldNativeDbTypes.Add("prod_Created", 4)
-      _FieldNativeDbTypes.Add("prod_Version", 8)
+      _FieldNativeDbTypes.Add("prod_pk", System.Data.SqlDbType.Int)
+      _FieldNativeDbTypes.Add("prod_SKU", System.Data.SqlDbType.VarChar)
+      _FieldNativeDbTypes.Add("prod_Name", System.Data.SqlDbType.NVarChar)
+      _FieldNativeDbTypes.Add("prod_Desc", System.Data.SqlDbType.NVarChar)
+      _FieldNativeDbTypes.Add("prod_Price", System.Data.SqlDbType.Money)
+      _FieldNativeDbTypes.Add("prod_Image", System.Data.SqlDbType.VarBinary)
+      _FieldNativeDbTypes.Add("prod_IsActive", System.Data.SqlDbType.Bit)
+      _FieldNativeDbTypes.Add("prod_Created", System.Data.SqlDbType.DateTime)
+      _FieldNativeDbTypes.Add("prod_Version", System.Data.SqlDbType.Int)
 
       ' Created empty, so no field has a permission key and a lookup by field name finds nothing.
       _FieldPermissionKeys = New System.Collections.Generic.Dictionary(Of String, String)(9)
